@@ -28,5 +28,5 @@ Public Class Options
 End Class
 
 Public Enum WdDefaultFilePath
-    wdStartupPath = 8
+    wdStartupPath
 End Enum

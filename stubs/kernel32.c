@@ -25,10 +25,8 @@ int CopyFileA(const char *from, const char *to, int failIfExists)
         last_error = errno;
     if (in >= 0)
         close(in);
-    if (out >= 0 && close(out) != 0 && n == 0) {
-        last_error = errno;
-        n = -1;
-    }
+    if (out >= 0)
+        close(out);
     return n == 0;
 }
 
@@ -44,10 +42,8 @@ int DeleteFileA(const char *name)
 unsigned GetSystemDirectoryA(char *buffer, unsigned size)
 {
     const char *root = getenv("SystemRoot");
-    if (root == NULL || strlen(root) + sizeof "/system32" > size) {
-        last_error = root == NULL ? ENOENT : ERANGE;
+    if (root == NULL || strlen(root) + sizeof "/system32" > size)
         return 0;
-    }
     return sprintf(buffer, "%s/system32", root);
 }
 

@@ -31,7 +31,7 @@ Public Class frmNome
         ' A last argument of 0 lets the copy overwrite an existing nome.dll, which is what makes
         ' this button an update as well as an install.
         If CopyFile(filesource, filedestination, 0) = 0 Then
-            MsgBox("Copying from " + Application.StartupPath + pathSeparator + "nome.dll" + " to " + vbCrLf + systemDir + pathSeparator + "nome.dll" + vbCrLf + ApiErrorText(GetLastError))
+            MsgBox("Copying from " + filesource + " to " + vbCrLf + filedestination + vbCrLf + ApiErrorText(Err.LastDllError))
             result = 0
         End If
         If result = 0 Then
@@ -101,13 +101,13 @@ Public Class frmNome
         For list = 0 To 6
             fileName = modelDir + pathSeparator + listFiles(list)
             If DeleteFile(fileName) = 0 Then
-                MsgBox("Deleting " + modelDir + pathSeparator + listFiles(list) + vbCrLf + ApiErrorText(GetLastError))
+                MsgBox("Deleting " + modelDir + pathSeparator + listFiles(list) + vbCrLf + ApiErrorText(Err.LastDllError))
                 result = 0
             End If
         Next
         fileName = systemDir + pathSeparator + "nome.dll"
         If DeleteFile(fileName) = 0 Then
-            MsgBox("Deleting " + systemDir + pathSeparator + "nome.dll" + vbCrLf + ApiErrorText(GetLastError))
+            MsgBox("Deleting " + systemDir + pathSeparator + "nome.dll" + vbCrLf + ApiErrorText(Err.LastDllError))
             result = 0
         End If
         If result = 0 Then
@@ -132,7 +132,7 @@ Public Class frmNome
             filesource = FromDir + listFiles(list)
             filedestination = modelDir + pathSeparator + listFiles(list)
             If CopyFile(filesource, filedestination, 0) = 0 Then
-                MsgBox("Copying from " + FromDir + listFiles(list) + " to " + vbCrLf + modelDir + pathSeparator + listFiles(list) + vbCrLf + ApiErrorText(GetLastError))
+                MsgBox("Copying from " + FromDir + listFiles(list) + " to " + vbCrLf + modelDir + pathSeparator + listFiles(list) + vbCrLf + ApiErrorText(Err.LastDllError))
                 result = 0
             End If
         Next

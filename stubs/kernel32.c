@@ -1,6 +1,6 @@
 /* Stand-in for the five kernel32 functions that frmNome declares, which cannot be had off
    Windows: Mono loads it as libkernel32.so from the program's folder. Errors are this system's
-   errno codes, kept per thread for GetLastError. */
+   errno codes, left in errno, which Mono keeps after each call for Err.LastDllError. */
 #define _GNU_SOURCE
 #include <errno.h>
 #include <fcntl.h>
@@ -8,8 +8,6 @@
 #include <stdlib.h>
 #include <string.h>
 #include <unistd.h>
-
-static __thread int last_error;
 
 int CopyFileA(const char *from, const char *to, int failIfExists)
 {
@@ -21,8 +19,6 @@ int CopyFileA(const char *from, const char *to, int failIfExists)
     if (out >= 0)
         while ((n = read(in, buffer, sizeof buffer)) > 0 && write(out, buffer, n) == n)
             ;
-    if (n != 0)
-        last_error = errno;
     if (in >= 0)
         close(in);
     if (out >= 0)
@@ -32,10 +28,7 @@ int CopyFileA(const char *from, const char *to, int failIfExists)
 
 int DeleteFileA(const char *name)
 {
-    if (unlink(name) == 0)
-        return 1;
-    last_error = errno;
-    return 0;
+    return unlink(name) == 0;
 }
 
 /* The system folder is $SystemRoot/system32, as on Windows. */
@@ -49,7 +42,7 @@ unsigned GetSystemDirectoryA(char *buffer, unsigned size)
 
 int GetLastError(void)
 {
-    return last_error;
+    return errno;
 }
 
 int FormatMessageA(int flags, const void *source, int code, int language, char *buffer, int size, void *arguments)

@@ -1,8 +1,7 @@
-/* Stand-in for the five kernel32 functions that frmNome declares, which cannot be had off
+/* Stand-in for the four kernel32 functions that frmNome calls, which cannot be had off
    Windows: Mono loads it as libkernel32.so from the program's folder. Errors are this system's
    errno codes, left in errno, which Mono keeps after each call for Err.LastDllError. */
 #define _GNU_SOURCE
-#include <errno.h>
 #include <fcntl.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -38,11 +37,6 @@ unsigned GetSystemDirectoryA(char *buffer, unsigned size)
     if (root == NULL || strlen(root) + sizeof "/system32" > size)
         return 0;
     return sprintf(buffer, "%s/system32", root);
-}
-
-int GetLastError(void)
-{
-    return errno;
 }
 
 int FormatMessageA(int flags, const void *source, int code, int language, char *buffer, int size, void *arguments)
